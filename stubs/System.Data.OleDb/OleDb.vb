@@ -7,12 +7,11 @@ Imports Microsoft.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
 
+    ' The name plays no part: the markers are bound by position.
     Public Class OleDbParameter
-        Public Property ParameterName As String
         Public Property Value As Object
 
         Public Sub New(ByVal name As String, ByVal value As Object)
-            ParameterName = name
             Me.Value = value
         End Sub
     End Class
