@@ -16,13 +16,12 @@ Public Class clsAgendaLidDa
         Dim dtAgendaLid As DataTable
         Dim oParam As System.Data.OleDb.OleDbParameter
         Dim oRow As DataRow
-        ' Filters on AgendaId, not AgendaLidId. When several members are signed up, only the first
-        ' returned row is used, and Rows(0) throws when there is none. AgendaId is not copied onto
+        ' Filters on AgendaLidId; Rows(0) throws when there is none. AgendaId is not copied onto
         ' the result.
-        Dim sSQL As String = "SELECT * FROM tblAgendaLid WHERE AgendaID=?"
+        Dim sSQL As String = "SELECT * FROM tblAgendaLid WHERE AgendaLidID=?"
         Dim oAgendaLid As clsAgendaLid
 
-        oParam = New OleDbParameter("AgendaId", sId)
+        oParam = New OleDbParameter("AgendaLidId", sId)
 
 
         dtAgendaLid = clsDatabase.GetDT(sSQL, oParam)
