@@ -9,14 +9,14 @@ Public Class clsLeraarDA
         Dim dt As DataTable
         Dim row As DataRow
         Dim oLeraar As clsLeraar
-        Dim sAdId As Object
-        Dim sNaam As Object
-        Dim sVnaam As Object
-        Dim sGebDatum As Object
-        Dim sTelNr As Object
-        Dim sEmail As Object
-        Dim bIsActname As Object
-        Dim sLId As Object
+        Dim sAdId As String
+        Dim sNaam As String
+        Dim sVnaam As String
+        Dim sGebDatum As String
+        Dim sTelNr As String
+        Dim sEmail As String
+        Dim bIsActief As String
+        Dim sLId As String
 
         ' Sorted on last name only, so teachers sharing a Naam have no guaranteed order among
         ' themselves.
@@ -34,12 +34,12 @@ Public Class clsLeraarDA
             sGebDatum = (Convert.ToString(row("Geboortedatum"))).Trim
             ' IsActief goes to text and back. CBool accepts "True" or "False", but a NULL column
             ' becomes an empty string, and CBool rejects that with an exception.
-            bIsActname = (Convert.ToString(row("IsActief"))).Trim
+            bIsActief = (Convert.ToString(row("IsActief"))).Trim
             sEmail = (Convert.ToString(row("Email"))).Trim
             sAdId = (Convert.ToString(row("AdresId"))).Trim
 
-            oLeraar = New clsLeraar(CStr(sNaam), CStr(sVnaam), CStr(sGebDatum), CStr(sAdId), CStr(sTelNr), CStr(sEmail), CBool(bIsActname))
-            oLeraar.LeraarId = CStr(sLId)
+            oLeraar = New clsLeraar(sNaam, sVnaam, sGebDatum, sAdId, sTelNr, sEmail, CBool(bIsActief))
+            oLeraar.LeraarId = sLId
             leraarLijst.Add(oLeraar)
         Next
         Return leraarLijst

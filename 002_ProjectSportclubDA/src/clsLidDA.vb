@@ -12,13 +12,13 @@ Public Class clsLidDA
         Dim dt As DataTable
         Dim lijstLeden As List(Of clsLid)
         Dim oLid As clsLid
-        Dim sVnaam As Object
-        Dim sNaam As Object
-        Dim sGebdatum As Object
-        Dim sTelnummer As Object
-        Dim sAdresId As Object
-        Dim sEmail As Object
-        Dim bActief As Object
+        Dim sVnaam As String
+        Dim sNaam As String
+        Dim sGebdatum As String
+        Dim sTelnummer As String
+        Dim sAdresId As String
+        Dim sEmail As String
+        Dim bActief As String
         ' Members are sorted on Naam only, so members with the same surname come back in whatever
         ' order the database returns them.
         sSql = "SELECT * FROM tblLid ORDER BY Naam"
@@ -28,7 +28,7 @@ Public Class clsLidDA
             ' Convert.ToString turns a null field into an empty string, so missing values arrive
             ' as "" and not as Nothing.
             sNaam = Convert.ToString(dr.Item("Naam")).Trim
-            Dim LidId As Object = Convert.ToString(dr.Item("LidId")).Trim
+            Dim sLidId As String = Convert.ToString(dr.Item("LidId")).Trim
             'ipv dr(0) meegeven => is wat vaag
             sVnaam = Convert.ToString(dr.Item("Voornaam")).Trim
             sTelnummer = Convert.ToString(dr.Item("Telefoonnummer")).Trim
@@ -39,8 +39,8 @@ Public Class clsLidDA
             bActief = Convert.ToString(dr.Item("IsActief")).Trim
             sEmail = Convert.ToString(dr.Item("Email")).Trim
             sAdresId = Convert.ToString(dr.Item("AdresId")).Trim
-            oLid = New clsLid(CStr(sNaam), CStr(sVnaam), CStr(sGebdatum), CStr(sAdresId), CStr(sTelnummer), CStr(sEmail), CBool(bActief))
-            oLid.LidId = CStr(LidId)
+            oLid = New clsLid(sNaam, sVnaam, sGebdatum, sAdresId, sTelnummer, sEmail, CBool(bActief))
+            oLid.LidId = sLidId
             lijstLeden.Add(oLid)
         Next
         Return lijstLeden
