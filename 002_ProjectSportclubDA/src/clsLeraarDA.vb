@@ -49,9 +49,9 @@ Public Class clsLeraarDA
     Public Shared Function GetLeraarId(ByVal sNaam As String, ByVal sVnaam As String, ByVal sAdresId As String) As String
         Dim sLId As String
         Dim sqlSelect As String
-        Dim Type As OleDbParameter
-        Dim Soort As OleDbParameter
-        Dim adrId As OleDbParameter
+        Dim nPar As OleDbParameter
+        Dim vPar As OleDbParameter
+        Dim aPar As OleDbParameter
         Dim dt As DataTable
         Dim row As DataRow
 
@@ -59,12 +59,12 @@ Public Class clsLeraarDA
         sqlSelect = "SELECT * FROM tblLeraar WHERE Naam=? AND Voornaam=? AND AdresId=?"
 
         'parameters aanmaken
-        Type = New OleDbParameter("Naam", sNaam)
-        Soort = New OleDbParameter("Voornaam", sVnaam)
-        adrId = New OleDbParameter("AdresId", sAdresId)
+        nPar = New OleDbParameter("Naam", sNaam)
+        vPar = New OleDbParameter("Voornaam", sVnaam)
+        aPar = New OleDbParameter("AdresId", sAdresId)
 
         'uitvoeren select statement
-        dt = clsDatabase.GetDT(sqlSelect, New OleDbParameter() {Type, Soort, adrId})
+        dt = clsDatabase.GetDT(sqlSelect, New OleDbParameter() {nPar, vPar, aPar})
         ' All three values must match exactly. No match throws, and duplicates yield the id of the
         ' first row.
         row = dt.Rows(0)
