@@ -16,8 +16,8 @@ Public Class clsAgendaDA
     ''' <remarks></remarks>
     Public Shared Function GetAgendaDag(ByVal sDatum As String, ByVal sDagId As String) As List(Of clsAgenda)
         Dim dtAgenda As DataTable
-        Dim oParam2 As OleDbParameter
         Dim oParam1 As OleDbParameter
+        Dim oParam2 As OleDbParameter
         Dim oParam3 As OleDbParameter
         ' A slot is active on sDatum when Begindatum <= sDatum <= Einddatum, so the same value is
         ' bound twice. The inner join with tblAgendaLid leaves out slots without sign-ups and
@@ -32,13 +32,13 @@ Public Class clsAgendaDA
         Dim oAgenda As clsAgenda
 
         ' These three must be passed in the order Begindatum, Einddatum, DagId to match the
-        ' markers. The variable numbering does not follow that order.
-        oParam2 = New OleDbParameter("tblActiviteit.Begindatum", sDatum)
-        oParam1 = New OleDbParameter("tblActiviteit.Einddatum", sDatum)
+        ' markers.
+        oParam1 = New OleDbParameter("tblActiviteit.Begindatum", sDatum)
+        oParam2 = New OleDbParameter("tblActiviteit.Einddatum", sDatum)
         oParam3 = New OleDbParameter("tblAgenda.DagId", sDagId)
 
         'Uitvoeren query
-        dtAgenda = clsDatabase.GetDT(sSQL, oParam2, oParam1, oParam3)
+        dtAgenda = clsDatabase.GetDT(sSQL, oParam1, oParam2, oParam3)
         ltnAgenda = New List(Of clsAgenda)
 
         'Lines toevoegen aan listing
@@ -268,9 +268,7 @@ Public Class clsAgendaDA
         Dim oParCol As OleDbParameter
         Dim sSQL As String = "DELETE * FROM tblAgenda WHERE tblAgenda.LeraarId=?"
 
-        ' The parameter name plays no part in binding. The value goes to the single ? and is
-        ' compared with LeraarId.
-        oParCol = New OleDbParameter("tblAgenda.ActiviteitId", sLeraarId)
+        oParCol = New OleDbParameter("tblAgenda.LeraarId", sLeraarId)
 
         dtAgenda = clsDatabase.GetDT(sSQL, oParCol)
     End Sub
@@ -321,7 +319,7 @@ Public Class clsAgendaDA
         Dim sSQL As String = "SELECT AgendaId FROM tblAgendaLid where AgendaLidId=?"
         Dim oRow As DataRow
 
-        oParam1 = New OleDbParameter("tblAgenda.AgendaLidId", sId)
+        oParam1 = New OleDbParameter("tblAgendaLid.AgendaLidId", sId)
 
         dtAgenda = clsDatabase.GetDT(sSQL, oParam1)
 

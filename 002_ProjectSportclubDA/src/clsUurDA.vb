@@ -38,9 +38,8 @@ Public Class clsUurDA
         Dim dr As DataRow
         Dim sUurId As String
         sSql = "SELECT * FROM prmUur WHERE Uur=?"
-        ' The parameter is named UurId, but OleDb binds by position, so this value is compared
-        ' with the Uur column and has to match the stored time.
-        pUur = New OleDb.OleDbParameter("UurId", sUur)
+        ' The value is compared with the Uur column and has to match the stored time.
+        pUur = New OleDb.OleDbParameter("Uur", sUur)
         dt = clsDatabase.GetDT(sSql, pUur)
         dr = dt.Rows(0)
         sUurId = Convert.ToString(dr.Item("UurId")).Trim

@@ -56,9 +56,7 @@ Public Class clsZaalDA
         Dim pZaalId As OleDb.OleDbParameter
         Dim dr As DataRow
         sSql = "SELECT * FROM tblZaal WHERE ZaalId =?"
-        ' The parameter is named ZaalNaam but carries the id. OleDb binds by position, so the
-        ' value fills the ZaalId marker.
-        pZaalId = New OleDb.OleDbParameter("ZaalNaam", sZaalId)
+        pZaalId = New OleDb.OleDbParameter("ZaalId", sZaalId)
         dt = clsDatabase.GetDT(sSql, pZaalId)
         ' Rows(0) throws when no hall has this id.
         dr = dt.Rows(0)
