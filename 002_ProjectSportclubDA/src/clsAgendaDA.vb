@@ -358,7 +358,7 @@ Public Class clsAgendaDA
     ''' <remarks></remarks>
     Public Shared Sub VerwijderAgendaById(ByVal sAgendaId As String)
         'Variabelen
-        Dim dtAgendaLid As DataTable
+        Dim dtAgenda As DataTable
         Dim oParCol As OleDbParameter
         ' Deletes the tblAgenda row only. GetAantalAgendaByAgendaId tells whether any sign-ups
         ' still refer to it.
@@ -366,7 +366,7 @@ Public Class clsAgendaDA
 
         oParCol = New OleDbParameter("AgendaId", sAgendaId)
 
-        dtAgendaLid = clsDatabase.GetDT(sSQL, oParCol)
+        dtAgenda = clsDatabase.GetDT(sSQL, oParCol)
     End Sub
 
 End Class

@@ -110,30 +110,29 @@ Public Class clsAgendaLidDa
         Dim dtAgendaLid As DataTable
         Dim oParam1 As System.Data.OleDb.OleDbParameter
         ' Only AgendaId occurs in both tables, so the other columns keep their plain names. Id is
-        ' left unset on each result. "ActiviteitID" still finds ActiviteitId because DataRow
-        ' column lookup falls back to a case-insensitive match.
+        ' left unset on each result.
         Dim sSQL As String = "SELECT * FROM tblAgenda INNER JOIN tblAgendaLid ON tblAgenda.AgendaId = tblAgendaLid.AgendaId WHERE tblAgendaLid.LidId = ?"
 
-        Dim ltnAgendaLid As List(Of clsAgenda)
-        Dim oAgendaLid As clsAgenda
+        Dim ltnAgenda As List(Of clsAgenda)
+        Dim oAgenda As clsAgenda
 
         oParam1 = New OleDbParameter("tblAgendaLid.LidId", sId)
 
         'Uitvoeren query
         dtAgendaLid = clsDatabase.GetDT(sSQL, oParam1)
-        ltnAgendaLid = New List(Of clsAgenda)
+        ltnAgenda = New List(Of clsAgenda)
 
         'Lines toevoegen aan listing
         For Each oRow As DataRow In dtAgendaLid.Rows
-            oAgendaLid = New clsAgenda()
-            oAgendaLid.ActiviteitId = Convert.ToString(oRow("ActiviteitID")).Trim()
-            oAgendaLid.Dag = Convert.ToString(oRow("DagId")).Trim()
-            oAgendaLid.LeraarId = Convert.ToString(oRow("LeraarId")).Trim()
-            oAgendaLid.Uur = Convert.ToString(oRow("UurId")).Trim()
-            ltnAgendaLid.Add(oAgendaLid)
+            oAgenda = New clsAgenda()
+            oAgenda.ActiviteitId = Convert.ToString(oRow("ActiviteitId")).Trim()
+            oAgenda.Dag = Convert.ToString(oRow("DagId")).Trim()
+            oAgenda.LeraarId = Convert.ToString(oRow("LeraarId")).Trim()
+            oAgenda.Uur = Convert.ToString(oRow("UurId")).Trim()
+            ltnAgenda.Add(oAgenda)
         Next
 
-        Return ltnAgendaLid
+        Return ltnAgenda
 
     End Function
 
