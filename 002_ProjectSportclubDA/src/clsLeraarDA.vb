@@ -181,7 +181,6 @@ Public Class clsLeraarDA
         Dim leraarParam As OleDbParameter
 
         sqlSelect = "SELECT * FROM tblLeraar WHERE LeraarId=?"
-        dt = New DataTable
         leraarParam = New OleDbParameter("LeraarId", sId)
         dt = clsDatabase.GetDT(sqlSelect, New OleDbParameter() {leraarParam})
 

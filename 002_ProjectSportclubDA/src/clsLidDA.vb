@@ -152,7 +152,6 @@ Public Class clsLidDA
         Dim pId As OleDbParameter
         Dim dr As DataRow
         sSql = "SELECT * FROM tblLid WHERE LidId=?"
-        dt = New DataTable
         pId = New OleDbParameter("LidId", sId)
         dt = clsDatabase.GetDT(sSql, pId)
         ' This line is outside the Try, so an unknown LidId still throws.
