@@ -7,7 +7,7 @@ Public Class clsLeraar
     Private msLeraarVnaam As String
     Private msLeraarGebDatum As String
     Private msLeraarAdresId As String
-    Private msLeraarIsActief As Boolean
+    Private mbLeraarIsActief As Boolean
     Private msLeraarTelNr As String
     Private msLeraarEmail As String
 
@@ -55,10 +55,10 @@ Public Class clsLeraar
     End Property
     Public Property LeraarIsActief As Boolean
         Get
-            Return msLeraarIsActief
+            Return mbLeraarIsActief
         End Get
-        Set(sActief As Boolean)
-            msLeraarIsActief = sActief
+        Set(bActief As Boolean)
+            mbLeraarIsActief = bActief
         End Set
     End Property
     Public Property LeraarTelNr As String

@@ -8,7 +8,7 @@ Public Class clsLid
     Private msLidVnaam As String
     Private msLidGebDatum As String
     Private msLidAdresId As String
-    Private msLidIsActief As Boolean
+    Private mbLidIsActief As Boolean
     Private msLidTelNr As String
     Private msLidEmail As String
 
@@ -56,10 +56,10 @@ Public Class clsLid
     End Property
     Public Property LidIsActief As Boolean
         Get
-            Return msLidIsActief
+            Return mbLidIsActief
         End Get
-        Set(sActief As Boolean)
-            msLidIsActief = sActief
+        Set(bActief As Boolean)
+            mbLidIsActief = bActief
         End Set
     End Property
     Public Property LidTelNr As String

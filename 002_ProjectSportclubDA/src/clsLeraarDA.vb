@@ -15,7 +15,7 @@ Public Class clsLeraarDA
         Dim sGebDatum As String
         Dim sTelNr As String
         Dim sEmail As String
-        Dim bIsActief As String
+        Dim sIsActief As String
         Dim sLId As String
 
         ' Sorted on last name only, so teachers sharing a Naam have no guaranteed order among
@@ -34,11 +34,11 @@ Public Class clsLeraarDA
             sGebDatum = (Convert.ToString(row("Geboortedatum"))).Trim
             ' IsActief goes to text and back. CBool accepts "True" or "False", but a NULL column
             ' becomes an empty string, and CBool rejects that with an exception.
-            bIsActief = (Convert.ToString(row("IsActief"))).Trim
+            sIsActief = (Convert.ToString(row("IsActief"))).Trim
             sEmail = (Convert.ToString(row("Email"))).Trim
             sAdId = (Convert.ToString(row("AdresId"))).Trim
 
-            oLeraar = New clsLeraar(sNaam, sVnaam, sGebDatum, sAdId, sTelNr, sEmail, CBool(bIsActief))
+            oLeraar = New clsLeraar(sNaam, sVnaam, sGebDatum, sAdId, sTelNr, sEmail, CBool(sIsActief))
             oLeraar.LeraarId = sLId
             leraarLijst.Add(oLeraar)
         Next

@@ -18,7 +18,7 @@ Public Class clsLidDA
         Dim sTelnummer As String
         Dim sAdresId As String
         Dim sEmail As String
-        Dim bActief As String
+        Dim sActief As String
         ' Members are sorted on Naam only, so members with the same surname come back in whatever
         ' order the database returns them.
         sSql = "SELECT * FROM tblLid ORDER BY Naam"
@@ -36,10 +36,10 @@ Public Class clsLidDA
             sGebdatum = Convert.ToString(dr.Item("Geboortedatum")).Trim
             ' A Boolean column comes back as the text "True" or "False", which CBool turns back
             ' into a Boolean for the constructor.
-            bActief = Convert.ToString(dr.Item("IsActief")).Trim
+            sActief = Convert.ToString(dr.Item("IsActief")).Trim
             sEmail = Convert.ToString(dr.Item("Email")).Trim
             sAdresId = Convert.ToString(dr.Item("AdresId")).Trim
-            oLid = New clsLid(sNaam, sVnaam, sGebdatum, sAdresId, sTelnummer, sEmail, CBool(bActief))
+            oLid = New clsLid(sNaam, sVnaam, sGebdatum, sAdresId, sTelnummer, sEmail, CBool(sActief))
             oLid.LidId = sLidId
             lijstLeden.Add(oLid)
         Next
